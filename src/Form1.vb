@@ -168,7 +168,7 @@ Public Class Form1
                 ' "C:\apps\game.apk", look4 ends at 8, Mid starts just after the backslash,
                 ' and appName is "game" once the 4 characters of ".apk" are dropped.
                 For i = Len(tempstring4) - 1 To 0 Step -1
-                    If tempstring4.Substring(i, 1).ToLower = "\" Then
+                    If tempstring4.Substring(i, 1).ToLower = Path.DirectorySeparatorChar Then
                         tempstring4 = Mid(TextBox4.Text, i + 2, look4)
                         appName = Mid(TextBox4.Text, i + 2, look4 - 4)
                         Exit For
@@ -215,7 +215,7 @@ Public Class Form1
                 ' The folder's last path segment becomes the base name that the sign and align
                 ' steps rebuild, so all three loops must keep cutting the same way.
                 For i = Len(tempstring) - 1 To 0 Step -1
-                    If tempstring.Substring(i, 1).ToLower = "\" Then
+                    If tempstring.Substring(i, 1).ToLower = Path.DirectorySeparatorChar Then
                         appName = Mid(TextBox5.Text, i + 2, look)
 
                         Exit For
@@ -250,7 +250,7 @@ Public Class Form1
                 Dim i As Integer
 
                 For i = Len(tempstring) - 1 To 0 Step -1
-                    If tempstring.Substring(i, 1).ToLower = "\" Then
+                    If tempstring.Substring(i, 1).ToLower = Path.DirectorySeparatorChar Then
                         appName = Mid(TextBox5.Text, i + 2, look)
                         Exit For
                     End If
@@ -284,7 +284,7 @@ Public Class Form1
                 Dim i As Integer
                 Dim appName As String
                 For i = Len(tempstring3) - 1 To 0 Step -1
-                    If tempstring3.Substring(i, 1).ToLower = "\" Then
+                    If tempstring3.Substring(i, 1).ToLower = Path.DirectorySeparatorChar Then
                         appName = Mid(TextBox5.Text, i + 2, look3)
                         Exit For
                     End If
