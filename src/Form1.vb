@@ -34,14 +34,14 @@ Public Class Form1
         Dim fso As Object = CreateObject("Scripting.FileSystemObject")
 
         'Checking for the needed files...
-        Dim apktool As String = CurDir() & "\_tools\apktool.bat"
-        Dim signerpk As String = CurDir() & "\_tools\signapk.jar"
-        Dim zipalign As String = CurDir() & "\_tools\sdktools\zipalign.exe"
+        Dim apktool As String = Application.StartupPath & "\_tools\apktool.bat"
+        Dim signerpk As String = Application.StartupPath & "\_tools\signapk.jar"
+        Dim zipalign As String = Application.StartupPath & "\_tools\sdktools\zipalign.exe"
 
         ' Later steps read the tool paths from these boxes' text, so the found path is written
         ' back into them.
         If fso.FileExists(apktool) = True Then
-            TextBox1.Text = CurDir() & "\_tools\apktool.bat"
+            TextBox1.Text = Application.StartupPath & "\_tools\apktool.bat"
             TextBox1.ForeColor = Color.Green
         Else
             TextBox1.Text = "Not found"
@@ -49,7 +49,7 @@ Public Class Form1
         End If
 
         If fso.FileExists(signerpk) = True Then
-            TextBox2.Text = CurDir() & "\_tools\signapk.jar"
+            TextBox2.Text = Application.StartupPath & "\_tools\signapk.jar"
             TextBox2.ForeColor = Color.Green
         Else
             TextBox2.Text = "Not found"
@@ -57,7 +57,7 @@ Public Class Form1
         End If
 
         If fso.FileExists(zipalign) = True Then
-            TextBox3.Text = CurDir() & "\_tools\sdktools\zipalign.exe"
+            TextBox3.Text = Application.StartupPath & "\_tools\sdktools\zipalign.exe"
             TextBox3.ForeColor = Color.Green
         Else
             TextBox3.Text = "Not found"
@@ -78,18 +78,22 @@ Public Class Form1
         JAVA_dll_Path = JAVA_dll_Path + "java.dll"
 
         fso = CreateObject("Scripting.FileSystemObject")
-        ' If any one of the three files is missing, all three are copied, overwriting existing
-        ' ones.
+        ' If any one of the three files is missing, the missing ones are copied; a file that is
+        ' already there is kept.
         If fso.FileExists(System_Directory) = False Or fso.FileExists(JAVA_exe_Path) = False Or fso.FileExists(JAVA_dll_Path) = False Then
             MsgBox("In the first run, some files be copied to system directory.")
-            Dim aapt_Path As String = Application.StartupPath + "\_tools\needed\aapt.exe"
-            My.Computer.FileSystem.CopyFile(aapt_Path, System_Directory, True)
+            Try
+                Dim aapt_Path As String = Application.StartupPath + "\_tools\needed\aapt.exe"
+                If fso.FileExists(System_Directory) = False Then My.Computer.FileSystem.CopyFile(aapt_Path, System_Directory, True)
 
-            aapt_Path = Application.StartupPath + "\_tools\needed\java.exe"
-            My.Computer.FileSystem.CopyFile(aapt_Path, JAVA_exe_Path, True)
+                aapt_Path = Application.StartupPath + "\_tools\needed\java.exe"
+                If fso.FileExists(JAVA_exe_Path) = False Then My.Computer.FileSystem.CopyFile(aapt_Path, JAVA_exe_Path, True)
 
-            aapt_Path = Application.StartupPath + "\_tools\needed\java.dll"
-            My.Computer.FileSystem.CopyFile(aapt_Path, JAVA_dll_Path, True)
+                aapt_Path = Application.StartupPath + "\_tools\needed\java.dll"
+                If fso.FileExists(JAVA_dll_Path) = False Then My.Computer.FileSystem.CopyFile(aapt_Path, JAVA_dll_Path, True)
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            End Try
         End If
 
     End Sub
@@ -103,6 +107,7 @@ Public Class Form1
 
         With OFD
             .InitialDirectory = CurDir()
+            .RestoreDirectory = True
             .Filter = "apktool (*.bat)|apktool.bat|Todos los archivos (*.*)|*.*"
             If OFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Dim ruta = OFD.FileName
@@ -130,6 +135,7 @@ Public Class Form1
 
         With OFD
             .InitialDirectory = CurDir()
+            .RestoreDirectory = True
             .Filter = "signapk (*.jar)|signapk.jar|Todos los archivos (*.*)|*.*"
             If OFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Dim ruta = OFD.FileName
@@ -145,6 +151,7 @@ Public Class Form1
 
         With OFD
             .InitialDirectory = CurDir()
+            .RestoreDirectory = True
             .Filter = "zipalign (*.exe)|zipalign.exe|Todos los archivos (*.*)|*.*"
             If OFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Dim ruta = OFD.FileName
@@ -260,8 +267,8 @@ Public Class Form1
                 Dim signapk As String = TextBox2.Text
                 Dim apk_recompiled As String = CurDir() + "\decompiled_aplications\" + appName + "_recompiled.apk"
                 Dim APK_SIGNED As String = CurDir() + "\decompiled_aplications\" + appName + "_signed.apk"
-                Dim x509 As String = CurDir() + "\_tools\" + "testkey.x509.pem"
-                Dim pk8 As String = CurDir() + "\_tools\" + "testkey.pk8"
+                Dim x509 As String = Application.StartupPath + "\_tools\" + "testkey.x509.pem"
+                Dim pk8 As String = Application.StartupPath + "\_tools\" + "testkey.pk8"
 
                 signapk = TextBox2.Text
                 ' "java" is resolved through the search path. Signing uses the test key pair
@@ -296,9 +303,12 @@ Public Class Form1
                 Dim ALIGNED_APK As String = CurDir() & "\" & appName & "_final.apk"
                 APK = CurDir() & "\decompiled_aplications\" & appName & "_signed.apk"
                 ' The final True makes Shell wait for zipalign to exit, so the deletions below
-                ' run only after alignment. "-f" overwrites an existing output file, and 4 is
-                ' the alignment in bytes.
+                ' run only after alignment, and only if it wrote the final APK. "-f" overwrites an
+                ' existing output file, and 4 is the alignment in bytes.
+                Dim LAST_WRITE As Date = File.GetLastWriteTime(ALIGNED_APK)
                 Shell(ControlChars.Quote + zipALIGNNER + ControlChars.Quote + " -f 4 " + ControlChars.Quote + APK + ControlChars.Quote + " " + ControlChars.Quote + ALIGNED_APK + ControlChars.Quote, AppWinStyle.NormalFocus, True)
+
+                If File.GetLastWriteTime(ALIGNED_APK) = LAST_WRITE Then Throw New IOException("zipalign did not write " & ALIGNED_APK & ". ")
 
                 Dim DELETEME As String = CurDir() & "\decompiled_aplications\" & appName & "_recompiled.apk"
                 ' Intermediates go to the Recycle Bin. If the user cancels the dialog, an

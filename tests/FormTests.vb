@@ -5,26 +5,39 @@ Imports Xunit
 Public Class FormTests
     <Fact>
     Public Sub StartShowsFoundToolsAndCopiesNeededFilesOnlyOnFirstRun()
+        ' Started from another folder, the tools are still found beside the program.
         Dim folder = Path.Combine(Path.GetTempPath(), "art_start_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(folder, "_tools"))
-        File.WriteAllText(Path.Combine(folder, "_tools", "apktool.bat"), "")
-        File.WriteAllText(Path.Combine(folder, "_tools", "signapk.jar"), "")
+        Directory.CreateDirectory(folder)
+        ' Under Mono the system folder is "", so the files land in the current folder. One that
+        ' is already there is kept.
+        File.WriteAllText(Path.Combine(folder, "java.exe"), "installed")
+        Dim zipalign = Path.Combine(Home, "_tools", "sdktools", "zipalign.exe")
+        File.Move(zipalign, zipalign & ".away")
         ChDir(folder)
-        Using f As New Form1
-            Assert.Equal({"In the first run, some files be copied to system directory."}, Answering(AddressOf f.Show))
-            Assert.Equal(folder & "\_tools\apktool.bat", f.TextBox1.Text)
-            Assert.Equal(Color.Green, f.TextBox1.ForeColor)
-            Assert.Equal(folder & "\_tools\signapk.jar", f.TextBox2.Text)
-            Assert.Equal(Color.Green, f.TextBox2.ForeColor)
-            Assert.Equal("Not found", f.TextBox3.Text)
-            Assert.Equal(Color.Red, f.TextBox3.ForeColor)
-        End Using
-        ' Under Mono the system folder is "", so the files land in the current folder.
-        For Each name In {"aapt.exe", "java.exe", "java.dll"}
+        Try
+            Using f As New Form1
+                Assert.Equal({"In the first run, some files be copied to system directory."}, Answering(AddressOf f.Show))
+                Assert.Equal(Home & "\_tools\apktool.bat", f.TextBox1.Text)
+                Assert.Equal(Color.Green, f.TextBox1.ForeColor)
+                Assert.Equal(Home & "\_tools\signapk.jar", f.TextBox2.Text)
+                Assert.Equal(Color.Green, f.TextBox2.ForeColor)
+                Assert.Equal("Not found", f.TextBox3.Text)
+                Assert.Equal(Color.Red, f.TextBox3.ForeColor)
+            End Using
+        Finally
+            File.Move(zipalign & ".away", zipalign)
+        End Try
+        Assert.Equal("installed", File.ReadAllText(Path.Combine(folder, "java.exe")))
+        For Each name In {"aapt.exe", "java.dll"}
             Assert.Equal(File.ReadAllText(Path.Combine(Home, "_tools", "needed", name)), File.ReadAllText(Path.Combine(folder, name)))
         Next
         Using f As New Form1
             Assert.Empty(Answering(AddressOf f.Show))
+        End Using
+        ' Where the files can't be written, the start says so and goes on.
+        ChDir("/proc")
+        Using f As New Form1
+            Assert.Equal(2, Answering(AddressOf f.Show).Count)
         End Using
     End Sub
 
