@@ -41,7 +41,7 @@ Public Class Form1
         ' Later steps read the tool paths from these boxes' text, so the found path is written
         ' back into them.
         If fso.FileExists(apktool) = True Then
-            TextBox1.Text = Application.StartupPath & "\_tools\apktool.bat"
+            TextBox1.Text = apktool
             TextBox1.ForeColor = Color.Green
         Else
             TextBox1.Text = "Not found"
@@ -49,7 +49,7 @@ Public Class Form1
         End If
 
         If fso.FileExists(signerpk) = True Then
-            TextBox2.Text = Application.StartupPath & "\_tools\signapk.jar"
+            TextBox2.Text = signerpk
             TextBox2.ForeColor = Color.Green
         Else
             TextBox2.Text = "Not found"
@@ -57,7 +57,7 @@ Public Class Form1
         End If
 
         If fso.FileExists(zipalign) = True Then
-            TextBox3.Text = Application.StartupPath & "\_tools\sdktools\zipalign.exe"
+            TextBox3.Text = zipalign
             TextBox3.ForeColor = Color.Green
         Else
             TextBox3.Text = "Not found"
