@@ -67,7 +67,7 @@ Public Class Form1
         ' SpecialFolder.System has no trailing backslash, so "C:\Windows\system32" becomes
         ' "C:\WINDOWS\" and the file names below append cleanly. Upper-casing makes the
         ' "SYSTEM32" match work whatever the case.
-        Dim System_Directory As String = Environment.GetFolderPath(Environment.SpecialFolder.System).ToString.ToUpper
+        Dim System_Directory As String = Environment.GetFolderPath(Environment.SpecialFolder.System).ToUpper
         System_Directory = System_Directory.Replace("SYSTEM32", "")
 
         Dim JAVA_exe_Path = System_Directory
@@ -77,7 +77,6 @@ Public Class Form1
         JAVA_exe_Path = JAVA_exe_Path + "java.exe"
         JAVA_dll_Path = JAVA_dll_Path + "java.dll"
 
-        fso = CreateObject("Scripting.FileSystemObject")
         ' If any one of the three files is missing, the missing ones are copied; a file that is
         ' already there is kept.
         If fso.FileExists(System_Directory) = False Or fso.FileExists(JAVA_exe_Path) = False Or fso.FileExists(JAVA_dll_Path) = False Then
@@ -110,8 +109,7 @@ Public Class Form1
             .RestoreDirectory = True
             .Filter = "apktool (*.bat)|apktool.bat|Todos los archivos (*.*)|*.*"
             If OFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Dim ruta = OFD.FileName
-                TextBox1.Text = ruta
+                TextBox1.Text = OFD.FileName
                 TextBox1.ForeColor = Color.Green
             End If
         End With
@@ -138,8 +136,7 @@ Public Class Form1
             .RestoreDirectory = True
             .Filter = "signapk (*.jar)|signapk.jar|Todos los archivos (*.*)|*.*"
             If OFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Dim ruta = OFD.FileName
-                TextBox2.Text = ruta
+                TextBox2.Text = OFD.FileName
                 TextBox2.ForeColor = Color.Green
             End If
         End With
@@ -154,8 +151,7 @@ Public Class Form1
             .RestoreDirectory = True
             .Filter = "zipalign (*.exe)|zipalign.exe|Todos los archivos (*.*)|*.*"
             If OFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Dim ruta = OFD.FileName
-                TextBox3.Text = ruta
+                TextBox3.Text = OFD.FileName
                 TextBox3.ForeColor = Color.Green
             End If
         End With
@@ -176,7 +172,6 @@ Public Class Form1
                 ' and appName is "game" once the 4 characters of ".apk" are dropped.
                 For i = Len(tempstring4) - 1 To 0 Step -1
                     If tempstring4.Substring(i, 1).ToLower = Path.DirectorySeparatorChar Then
-                        tempstring4 = Mid(TextBox4.Text, i + 2, look4)
                         appName = Mid(TextBox4.Text, i + 2, look4 - 4)
                         Exit For
                     End If
@@ -270,7 +265,6 @@ Public Class Form1
                 Dim x509 As String = Application.StartupPath + "\_tools\" + "testkey.x509.pem"
                 Dim pk8 As String = Application.StartupPath + "\_tools\" + "testkey.pk8"
 
-                signapk = TextBox2.Text
                 ' "java" is resolved through the search path. Signing uses the test key pair
                 ' from _tools and writes "_signed.apk", which Button7 expects.
                 Shell("java -jar " + ControlChars.Quote + signapk + ControlChars.Quote + " " + ControlChars.Quote + x509 + ControlChars.Quote + " " + ControlChars.Quote + pk8 + ControlChars.Quote + " " + ControlChars.Quote + apk_recompiled + ControlChars.Quote + " " + ControlChars.Quote + APK_SIGNED + ControlChars.Quote, AppWinStyle.NormalFocus)
