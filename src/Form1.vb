@@ -73,23 +73,23 @@ Public Class Form1
         Dim JAVA_exe_Path = System_Directory
         Dim JAVA_dll_Path = System_Directory
 
-        System_Directory = System_Directory + "aapt.exe"
+        Dim AAPT_exe_Path = System_Directory + "aapt.exe"
         JAVA_exe_Path = JAVA_exe_Path + "java.exe"
         JAVA_dll_Path = JAVA_dll_Path + "java.dll"
 
         ' If any one of the three files is missing, the missing ones are copied; a file that is
         ' already there is kept.
-        If fso.FileExists(System_Directory) = False Or fso.FileExists(JAVA_exe_Path) = False Or fso.FileExists(JAVA_dll_Path) = False Then
+        If fso.FileExists(AAPT_exe_Path) = False Or fso.FileExists(JAVA_exe_Path) = False Or fso.FileExists(JAVA_dll_Path) = False Then
             MsgBox("In the first run, some files be copied to system directory.")
             Try
-                Dim aapt_Path As String = Application.StartupPath + "\_tools\needed\aapt.exe"
-                If fso.FileExists(System_Directory) = False Then My.Computer.FileSystem.CopyFile(aapt_Path, System_Directory, True)
+                Dim Needed_Path As String = Application.StartupPath + "\_tools\needed\aapt.exe"
+                If fso.FileExists(AAPT_exe_Path) = False Then My.Computer.FileSystem.CopyFile(Needed_Path, AAPT_exe_Path, True)
 
-                aapt_Path = Application.StartupPath + "\_tools\needed\java.exe"
-                If fso.FileExists(JAVA_exe_Path) = False Then My.Computer.FileSystem.CopyFile(aapt_Path, JAVA_exe_Path, True)
+                Needed_Path = Application.StartupPath + "\_tools\needed\java.exe"
+                If fso.FileExists(JAVA_exe_Path) = False Then My.Computer.FileSystem.CopyFile(Needed_Path, JAVA_exe_Path, True)
 
-                aapt_Path = Application.StartupPath + "\_tools\needed\java.dll"
-                If fso.FileExists(JAVA_dll_Path) = False Then My.Computer.FileSystem.CopyFile(aapt_Path, JAVA_dll_Path, True)
+                Needed_Path = Application.StartupPath + "\_tools\needed\java.dll"
+                If fso.FileExists(JAVA_dll_Path) = False Then My.Computer.FileSystem.CopyFile(Needed_Path, JAVA_dll_Path, True)
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
