@@ -94,7 +94,7 @@ Module Driver
         End Using
     End Function
 
-    ''' <summary>Builds a small APK with aapt, as JOBS.md's command does.</summary>
+    ''' <summary>Builds a small APK with aapt.</summary>
     Function MakeApk(name As String) As String
         Dim source = Path.Combine(Path.GetTempPath(), name & "_src")
         Directory.CreateDirectory(Path.Combine(source, "res", "values"))
